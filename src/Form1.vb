@@ -5,12 +5,12 @@ Public Class Form1
         ' Any failing statement is skipped and the next one runs, so later steps see whatever
         ' state earlier ones left.
         On Error Resume Next
+        If OpenFileDialog1.ShowDialog() <> System.Windows.Forms.DialogResult.OK Then Exit Sub
 
         TextBox1.Clear()
         TextBox2.Clear()
         Label3.Text = ""
         Dim str As String
-        OpenFileDialog1.ShowDialog()
 
         If OpenFileDialog1.FileName <> "" Then
             _fileName = OpenFileDialog1.FileName
@@ -23,10 +23,9 @@ Public Class Form1
                    (buffer(0) = &HFF AndAlso buffer(1) = &HFE) OrElse '- Unicode (UTF-16)Little-Endian:intel  
                    (buffer(0) = &HFE AndAlso buffer(1) = &HFF) OrElse '- Unicode Big-Endian (Macintosh) 
                    (buffer(0) = 0 AndAlso buffer(1) = 0 AndAlso buffer(2) = &HFE AndAlso buffer(3) = &HFF) Then '- UTF-32 Big-Endian
-                    ' UTF-8 is chosen only when the byte after the three-byte mark is 49 (ASCII
-                    ' "1"); every other match, with a UTF-8 mark or not, takes the Unicode path
-                    ' and is decoded as UTF-16 little-endian.
-                    If buffer(3) = 49 Then
+                    ' The UTF-8 mark takes the UTF-8 path; the UTF-16 and UTF-32 marks take the
+                    ' Unicode path, decoded below in the byte order of the mark.
+                    If buffer(0) = &HEF Then
                         str = "UTF-8"
                         Label3.Text = _fileName.ToString & "為UTF-8的檔案格式"
                     Else
@@ -56,7 +55,7 @@ Public Class Form1
                 ' Files without a mark are read as code page 936 (Simplified Chinese GBK).
                 temp = System.Text.Encoding.Convert(System.Text.Encoding.GetEncoding(936), System.Text.Encoding.Unicode, b, 0, b.Length)
             ElseIf str = "Unicode" Then
-                temp = System.Text.Encoding.Convert(System.Text.Encoding.Unicode, System.Text.Encoding.Unicode, b, 0, b.Length)
+                temp = System.Text.Encoding.Convert(If(b(0) = &HFE, System.Text.Encoding.BigEndianUnicode, If(b(0) = 0, System.Text.Encoding.GetEncoding(12001), System.Text.Encoding.Unicode)), System.Text.Encoding.Unicode, b, 0, b.Length)
             ElseIf str = "UTF-8" Then
                 temp = System.Text.Encoding.Convert(System.Text.Encoding.GetEncoding(65001), System.Text.Encoding.Unicode, b, 0, b.Length)
             End If
@@ -65,10 +64,11 @@ Public Class Form1
             TextBox1.Text = text1
 
             fs.Close()
+            If Err.Number <> 0 Then Label3.Text = _fileName & "開啟失敗"
 
-            Button2.Enabled = True
-            Button3.Enabled = True
-            Button4.Enabled = True
+            Button2.Enabled = (Err.Number = 0)
+            Button3.Enabled = (Err.Number = 0)
+            Button4.Enabled = (Err.Number = 0)
         End If
     End Sub
     Function BB(ByVal Str As String) As String
@@ -81,6 +81,8 @@ Public Class Form1
 
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
         On Error Resume Next
+        ' Nothing is converted yet: writing would empty the opened file.
+        If TextBox2.Text = "" Then Exit Sub
         ' FileMode.Create truncates the opened file before the Big5 text is written.
         Dim fs As New IO.FileStream(_fileName, IO.FileMode.Create, IO.FileAccess.ReadWrite, IO.FileShare.ReadWrite)
         Using sw As New IO.StreamWriter(fs, System.Text.Encoding.GetEncoding(950)) 'Big5
@@ -88,6 +90,10 @@ Public Class Form1
             sw.Close()
             fs.Close()
         End Using
+        If Err.Number <> 0 Then
+            MsgBox(_fileName & "儲存失敗")
+            Exit Sub
+        End If
         ' Overwriting is allowed once per opened file; Save As stays available.
         Button3.Enabled = False
         Button4.Enabled = True
@@ -104,7 +110,7 @@ Public Class Form1
 
     Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
         On Error Resume Next
-        SaveFileDialog1.ShowDialog()
+        If SaveFileDialog1.ShowDialog() <> System.Windows.Forms.DialogResult.OK Then Exit Sub
         If SaveFileDialog1.FileName <> "" Then
             Dim fs As New IO.FileStream(SaveFileDialog1.FileName, IO.FileMode.Create, IO.FileAccess.ReadWrite, IO.FileShare.ReadWrite)
             Using sw As New IO.StreamWriter(fs, System.Text.Encoding.GetEncoding(950)) 'Big5
@@ -112,17 +118,18 @@ Public Class Form1
                 sw.Close()
                 fs.Close()
             End Using
+            If Err.Number <> 0 Then MsgBox(SaveFileDialog1.FileName & "儲存失敗")
         End If
     End Sub
 
     Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button5.Click
         On Error Resume Next
+        If OpenFileDialog1.ShowDialog() <> System.Windows.Forms.DialogResult.OK Then Exit Sub
 
         TextBox1.Clear()
         TextBox2.Clear()
         Label3.Text = ""
         Dim str As String
-        OpenFileDialog1.ShowDialog()
 
         If OpenFileDialog1.FileName <> "" Then
             _fileName = OpenFileDialog1.FileName
@@ -134,7 +141,7 @@ Public Class Form1
                    (buffer(0) = &HFF AndAlso buffer(1) = &HFE) OrElse '- Unicode (UTF-16)Little-Endian:intel  
                    (buffer(0) = &HFE AndAlso buffer(1) = &HFF) OrElse '- Unicode Big-Endian (Macintosh) 
                    (buffer(0) = 0 AndAlso buffer(1) = 0 AndAlso buffer(2) = &HFE AndAlso buffer(3) = &HFF) Then '- UTF-32 Big-Endian
-                    If buffer(3) = 49 Then
+                    If buffer(0) = &HEF Then
                         str = "UTF-8"
                         Label3.Text = _fileName.ToString & "為UTF-8的檔案格式"
                     Else
@@ -161,7 +168,7 @@ Public Class Form1
                 ' Simplified opener.
                 temp = System.Text.Encoding.Convert(System.Text.Encoding.GetEncoding(950), System.Text.Encoding.Unicode, b, 0, b.Length)
             ElseIf str = "Unicode" Then
-                temp = System.Text.Encoding.Convert(System.Text.Encoding.Unicode, System.Text.Encoding.Unicode, b, 0, b.Length)
+                temp = System.Text.Encoding.Convert(If(b(0) = &HFE, System.Text.Encoding.BigEndianUnicode, If(b(0) = 0, System.Text.Encoding.GetEncoding(12001), System.Text.Encoding.Unicode)), System.Text.Encoding.Unicode, b, 0, b.Length)
             ElseIf str = "UTF-8" Then
                 temp = System.Text.Encoding.Convert(System.Text.Encoding.GetEncoding(65001), System.Text.Encoding.Unicode, b, 0, b.Length)
             End If
@@ -170,6 +177,7 @@ Public Class Form1
             TextBox1.Text = text1
 
             fs.Close()
+            If Err.Number <> 0 Then Label3.Text = _fileName & "開啟失敗"
 
             ' A Traditional file is only shown; converting and saving stay off until a Simplified
             ' file is opened.

@@ -27,13 +27,14 @@ Public Class Form1Tests
         Return path
     End Function
 
-    ' The buttons read only the dialog's FileName after ShowDialog: a timer closes the dialog.
-    Private Sub ClickPastDialog(ByVal button As Button)
+    ' A timer answers the dialog or message that the button shows: its accept button takes the
+    ' FileName set beforehand, or closing it cancels.
+    Private Sub ClickPastDialog(ByVal button As Button, Optional ByVal accept As Boolean = True)
         Dim timer As New Timer With {.Interval = 300}
         AddHandler timer.Tick, Sub()
                                    timer.Stop()
                                    For Each other In Application.OpenForms.Cast(Of Form)().Where(Function(f) f IsNot form).ToList()
-                                       other.Close()
+                                       If accept AndAlso other.AcceptButton IsNot Nothing Then other.AcceptButton.PerformClick() Else other.Close()
                                    Next
                                End Sub
         timer.Start()
@@ -69,12 +70,13 @@ Public Class Form1Tests
     End Sub
 
     <Theory>
-    <InlineData(65001, "UTF-8")>
-    <InlineData(1200, "Unicode")>
-    Public Sub OpenSimplifiedReadsFilesWithAMark(ByVal codePage As Integer, ByVal format As String)
+    <InlineData(65001, "UTF-8", Simplified)>
+    <InlineData(65001, "UTF-8", "发现头发")>
+    <InlineData(1200, "Unicode", Simplified)>
+    Public Sub OpenSimplifiedReadsFilesWithAMark(ByVal codePage As Integer, ByVal format As String, ByVal content As String)
         Dim encoding = Text.Encoding.GetEncoding(codePage)
-        Dim path = OpenFile(form.Button1, encoding.GetPreamble().Concat(encoding.GetBytes(Simplified)).ToArray())
-        Assert.Equal(ChrW(&HFEFF) & Simplified, form.TextBox1.Text)
+        Dim path = OpenFile(form.Button1, encoding.GetPreamble().Concat(encoding.GetBytes(content)).ToArray())
+        Assert.Equal(ChrW(&HFEFF) & content, form.TextBox1.Text)
         Assert.Equal(path & "為" & format & "的檔案格式", form.Label3.Text)
     End Sub
 
@@ -84,6 +86,8 @@ Public Class Form1Tests
         OpenFile(form.Button5, Big5.GetBytes(Traditional))
         Assert.Equal(Traditional, form.TextBox1.Text)
         Assert.False(form.Button2.Enabled OrElse form.Button3.Enabled OrElse form.Button4.Enabled)
+        OpenFile(form.Button5, Text.Encoding.UTF8.GetPreamble().Concat(Text.Encoding.UTF8.GetBytes("發現頭髮")).ToArray())
+        Assert.Equal(ChrW(&HFEFF) & "發現頭髮", form.TextBox1.Text)
     End Sub
 
     <Fact>
@@ -101,19 +105,33 @@ Public Class Form1Tests
     <Fact>
     Public Sub SaveWritesBig5OverTheOpenedFileOnce()
         Dim path = OpenFile(form.Button1, Gbk.GetBytes(Simplified))
+        form.Button3.PerformClick()
+        Assert.Equal(Gbk.GetBytes(Simplified), IO.File.ReadAllBytes(path))
         form.TextBox2.Text = Traditional
+        ' A folder in the file's place makes the write fail: the button stays on for another try.
+        IO.File.Delete(path)
+        IO.Directory.CreateDirectory(path)
+        ClickPastDialog(form.Button3)
+        Assert.True(form.Button3.Enabled)
+        IO.Directory.Delete(path)
         form.Button3.PerformClick()
         Assert.Equal(Big5.GetBytes(Traditional), IO.File.ReadAllBytes(path))
         Assert.False(form.Button3.Enabled)
     End Sub
 
     <Fact>
-    Public Sub SaveAsWritesBig5ToTheChosenFile()
+    Public Sub SaveAsWritesBig5ToTheChosenFileAndNothingWhenCancelled()
         OpenFile(form.Button1, Gbk.GetBytes(Simplified))
         form.TextBox2.Text = Traditional
-        form.SaveFileDialog1.FileName = NewFile({})
+        ' A new name: the dialog asks before it overwrites an existing file.
+        Dim path = NewFile({})
+        IO.File.Delete(path)
+        form.SaveFileDialog1.FileName = path
         ClickPastDialog(form.Button4)
-        Assert.Equal(Big5.GetBytes(Traditional), IO.File.ReadAllBytes(form.SaveFileDialog1.FileName))
+        Assert.Equal(Big5.GetBytes(Traditional), IO.File.ReadAllBytes(path))
+        IO.File.WriteAllBytes(path, {})
+        ClickPastDialog(form.Button4, accept:=False)
+        Assert.Empty(IO.File.ReadAllBytes(path))
     End Sub
 
     <Fact>
