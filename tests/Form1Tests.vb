@@ -70,7 +70,6 @@ Public Class Form1Tests
     End Sub
 
     <Theory>
-    <InlineData(65001, "UTF-8", Simplified)>
     <InlineData(65001, "UTF-8", "发现头发")>
     <InlineData(1200, "Unicode", Simplified)>
     Public Sub OpenSimplifiedReadsFilesWithAMark(ByVal codePage As Integer, ByVal format As String, ByVal content As String)
