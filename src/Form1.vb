@@ -71,12 +71,12 @@ Public Class Form1
             Button4.Enabled = (Err.Number = 0)
         End If
     End Sub
-    Function BB(ByVal Str As String) As String
-        BB = StrConv(Str, VbStrConv.SimplifiedChinese, 2052)
+    Function ToSimplifiedChinese(ByVal Str As String) As String
+        ToSimplifiedChinese = StrConv(Str, VbStrConv.SimplifiedChinese, 2052)
     End Function
-    Function BB1(ByVal Str As String) As String
+    Function ToTraditionalChinese(ByVal Str As String) As String
         ' StrConv needs a locale ID for Chinese conversion; 1033 is en-US.
-        BB1 = StrConv(Str, VbStrConv.TraditionalChinese, 1033)
+        ToTraditionalChinese = StrConv(Str, VbStrConv.TraditionalChinese, 1033)
     End Function
 
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
@@ -105,7 +105,7 @@ Public Class Form1
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         On Error Resume Next
-        TextBox2.Text = BB1(TextBox1.Text)
+        TextBox2.Text = ToTraditionalChinese(TextBox1.Text)
     End Sub
 
     Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click

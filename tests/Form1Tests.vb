@@ -97,8 +97,8 @@ Public Class Form1Tests
     End Sub
 
     <Fact>
-    Public Sub BBTurnsTraditionalToSimplified()
-        Assert.Equal("发现头发", form.BB("發現頭髮"))
+    Public Sub ToSimplifiedChineseTurnsTraditionalToSimplified()
+        Assert.Equal("发现头发", form.ToSimplifiedChinese("發現頭髮"))
     End Sub
 
     <Fact>
