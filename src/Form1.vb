@@ -27,15 +27,15 @@ Public Class Form1
                     ' Unicode path, decoded below in the byte order of the mark.
                     If buffer(0) = &HEF Then
                         str = "UTF-8"
-                        Label3.Text = _fileName.ToString & "為UTF-8的檔案格式"
+                        Label3.Text = _fileName & "為UTF-8的檔案格式"
                     Else
                         str = "Unicode"
-                        Label3.Text = _fileName.ToString & "為Unicode的檔案格式"
+                        Label3.Text = _fileName & "為Unicode的檔案格式"
                     End If
 
                 Else
                     str = "ASCII"
-                    Label3.Text = _fileName.ToString & "為ANSI的檔案格式"
+                    Label3.Text = _fileName & "為ANSI的檔案格式"
                 End If
                 ' Rewind so the full read below starts at byte 0; any byte-order mark stays in the
                 ' decoded text.
@@ -60,8 +60,7 @@ Public Class Form1
                 temp = System.Text.Encoding.Convert(System.Text.Encoding.GetEncoding(65001), System.Text.Encoding.Unicode, b, 0, b.Length)
             End If
 
-            Dim text1 = System.Text.Encoding.Unicode.GetString(temp)
-            TextBox1.Text = text1
+            TextBox1.Text = System.Text.Encoding.Unicode.GetString(temp)
 
             fs.Close()
             If Err.Number <> 0 Then Label3.Text = _fileName & "開啟失敗"
@@ -143,15 +142,15 @@ Public Class Form1
                    (buffer(0) = 0 AndAlso buffer(1) = 0 AndAlso buffer(2) = &HFE AndAlso buffer(3) = &HFF) Then '- UTF-32 Big-Endian
                     If buffer(0) = &HEF Then
                         str = "UTF-8"
-                        Label3.Text = _fileName.ToString & "為UTF-8的檔案格式"
+                        Label3.Text = _fileName & "為UTF-8的檔案格式"
                     Else
                         str = "Unicode"
-                        Label3.Text = _fileName.ToString & "為Unicode的檔案格式"
+                        Label3.Text = _fileName & "為Unicode的檔案格式"
                     End If
 
                 Else
                     str = "ASCII"
-                    Label3.Text = _fileName.ToString & "為ANSI的檔案格式"
+                    Label3.Text = _fileName & "為ANSI的檔案格式"
                 End If
                 fs.Seek(0, IO.SeekOrigin.Begin)
             Else
@@ -173,8 +172,7 @@ Public Class Form1
                 temp = System.Text.Encoding.Convert(System.Text.Encoding.GetEncoding(65001), System.Text.Encoding.Unicode, b, 0, b.Length)
             End If
 
-            Dim text1 = System.Text.Encoding.Unicode.GetString(temp)
-            TextBox1.Text = text1
+            TextBox1.Text = System.Text.Encoding.Unicode.GetString(temp)
 
             fs.Close()
             If Err.Number <> 0 Then Label3.Text = _fileName & "開啟失敗"
