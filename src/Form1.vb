@@ -57,7 +57,7 @@ Public Class Form1
             ElseIf str = "Unicode" Then
                 temp = System.Text.Encoding.Convert(If(b(0) = &HFE, System.Text.Encoding.BigEndianUnicode, If(b(0) = 0, System.Text.Encoding.GetEncoding(12001), System.Text.Encoding.Unicode)), System.Text.Encoding.Unicode, b, 0, b.Length)
             ElseIf str = "UTF-8" Then
-                temp = System.Text.Encoding.Convert(System.Text.Encoding.GetEncoding(65001), System.Text.Encoding.Unicode, b, 0, b.Length)
+                temp = System.Text.Encoding.Convert(System.Text.Encoding.UTF8, System.Text.Encoding.Unicode, b, 0, b.Length)
             End If
 
             TextBox1.Text = System.Text.Encoding.Unicode.GetString(temp)
@@ -169,7 +169,7 @@ Public Class Form1
             ElseIf str = "Unicode" Then
                 temp = System.Text.Encoding.Convert(If(b(0) = &HFE, System.Text.Encoding.BigEndianUnicode, If(b(0) = 0, System.Text.Encoding.GetEncoding(12001), System.Text.Encoding.Unicode)), System.Text.Encoding.Unicode, b, 0, b.Length)
             ElseIf str = "UTF-8" Then
-                temp = System.Text.Encoding.Convert(System.Text.Encoding.GetEncoding(65001), System.Text.Encoding.Unicode, b, 0, b.Length)
+                temp = System.Text.Encoding.Convert(System.Text.Encoding.UTF8, System.Text.Encoding.Unicode, b, 0, b.Length)
             End If
 
             TextBox1.Text = System.Text.Encoding.Unicode.GetString(temp)
